@@ -128,8 +128,8 @@ Public Class Form1
         colorget = specialreader.ReadUInt16
         ' Offset 44 holds a 16-bit 5-6-5 colour with red in the top five bits. Each channel is
         ' scaled back to 0-255, so 0xF800 gives red 248, green 0, blue 0.
-        colorr = colorget \ 32 \ 64 * 8
-        colorg = (colorget \ 32) Mod 64 * 4
+        colorr = (colorget \ 32 \ 64) * 8
+        colorg = ((colorget \ 32) Mod 64) * 4
         colorb = (colorget Mod 32) * 8
         ' Packs as 0x00BBGGRR, the Win32 COLORREF order that FromWin32 expects; red 248 alone
         ' gives 248.
@@ -211,8 +211,8 @@ Public Class Form1
             specialreader = New BinaryReader(subfiles((ListBox1.SelectedIndex * 6) + ComboBox1.SelectedIndex))
             specialreader.BaseStream.Seek(44, SeekOrigin.Begin)
             colorget = specialreader.ReadUInt16
-            colorr = colorget \ 32 \ 64 * 8
-            colorg = (colorget \ 32) Mod 64 * 4
+            colorr = (colorget \ 32 \ 64) * 8
+            colorg = ((colorget \ 32) Mod 64) * 4
             colorb = (colorget Mod 32) * 8
             fullcolor = colorb * 65536 + colorg * 256 + colorr
             TextBox1.BackColor = ColorTranslator.FromWin32(CInt(fullcolor))

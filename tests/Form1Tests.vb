@@ -146,6 +146,34 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub ChoosingAStadiumOrConditionShowsItsSeatColour()
+        Using f As Form1 = Opened(MakeSpecial(), Nothing)
+            f.ListBox1.SelectedIndex = 1
+            Assert.Equal({248, 0, 0}, Shown(f))
+            f.ComboBox1.SelectedIndex = 4
+            Assert.Equal({0, 252, 0}, Shown(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ApplyPacksThePickedColourIntoTheSelectedSubfileOnly()
+        Using f As Form1 = Opened(MakeSpecial(), Nothing)
+            Dim before As Byte()() = f.subfiles.Select(Function(s) s.ToArray).ToArray
+            f.applyspecial.PerformClick()
+            Assert.Equal(before, f.subfiles.Select(Function(s) s.ToArray))
+            f.ListBox1.SelectedIndex = 3
+            Answer(Sub() Raise(f.TextBox1, "OnClick", EventArgs.Empty), PickColour(255, 128, 0))
+            Assert.Equal({255, 128, 0}, Shown(f))
+            f.applyspecial.PerformClick()
+            BitConverter.GetBytes(64512US).CopyTo(before(18), 44)
+            Assert.Equal(before, f.subfiles.Select(Function(s) s.ToArray))
+            f.ListBox1.SelectedIndex = 0
+            f.ListBox1.SelectedIndex = 3
+            Assert.Equal({248, 128, 0}, Shown(f))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesAllSubfilesAndTheHeader()
         Dim target As String = Path.Combine(dir, "saved_3342.bin")
         Using f As Form1 = Opened(MakeSpecial(), Nothing)
