@@ -31,7 +31,7 @@ Public Class Form1
             If ListBox1.Items.Count <> 0 Then
                 specialstream.Dispose()
             End If
-            specialstream = New FileStream(specialparamopen.FileName, FileMode.Open)
+            specialstream = New FileStream(specialparamopen.FileName, FileMode.Open, FileAccess.Read)
             ' On first open ComboBox1 is still disabled here, so its change handler reads nothing.
             ComboBox1.SelectedIndex = 0
             ComboBox1.Enabled = True
@@ -43,36 +43,38 @@ Public Class Form1
             subfiles = tools.splitmultizlibfile(specialstream)
             specialstream.Dispose()
             If pes2013exeopen.ShowDialog = DialogResult.OK Then
-                pes2013stream = New FileStream(pes2013exeopen.FileName, FileMode.Open)
+                pes2013stream = New FileStream(pes2013exeopen.FileName, FileMode.Open, FileAccess.Read)
                 pes2013reader = New BinaryReader(pes2013stream)
-                Dim i As Integer = 0
-                Do
-                    specialreader = New BinaryReader(subfiles(i))
-                    Dim stadiumindex As Integer = specialreader.ReadByte
-                    findstadium = False
-                    j = 1
+                Try
+                    Dim i As Integer = 0
                     Do
-                        ' The executable holds 240-byte records starting at this fixed offset. The
-                        ' first byte of each record is the stadium index, and at most 52 records
-                        ' are searched.
-                        pes2013reader.BaseStream.Seek(17774552 + (j - 1) * 240, SeekOrigin.Begin)
-                        If pes2013reader.ReadByte = stadiumindex Then
-                            ' Skips to byte 117 of the record, where a 52-byte name is read as
-                            ' UTF-8 without trimming.
-                            pes2013reader.BaseStream.Seek(116, SeekOrigin.Current)
-                            ListBox1.Items.Add(System.Text.Encoding.UTF8.GetString(pes2013reader.ReadBytes(52)))
-                            findstadium = True
-                        Else
-                            j = j + 1
+                        specialreader = New BinaryReader(subfiles(i))
+                        Dim stadiumindex As Integer = specialreader.ReadByte
+                        findstadium = False
+                        j = 1
+                        Do
+                            ' The executable holds 240-byte records starting at this fixed offset. The
+                            ' first byte of each record is the stadium index, and at most 52 records
+                            ' are searched.
+                            pes2013reader.BaseStream.Seek(17774552 + (j - 1) * 240, SeekOrigin.Begin)
+                            If pes2013reader.ReadByte = stadiumindex Then
+                                ' Skips to byte 117 of the record, where a 52-byte name is read as
+                                ' UTF-8 without trimming.
+                                pes2013reader.BaseStream.Seek(116, SeekOrigin.Current)
+                                ListBox1.Items.Add(System.Text.Encoding.UTF8.GetString(pes2013reader.ReadBytes(52)))
+                                findstadium = True
+                            Else
+                                j = j + 1
+                            End If
+                        Loop Until findstadium = True Or j > 52
+                        If findstadium = False Then
+                            ListBox1.Items.Add("Unknown stadium")
                         End If
-                    Loop Until findstadium = True Or j > 52
-                    If findstadium = False Then
-                        ListBox1.Items.Add("Unknown stadium")
-                    End If
-                    i = i + 6
-                Loop Until i >= 312 + 6
-
-                pes2013stream.Dispose()
+                        i = i + 6
+                    Loop Until i >= 312 + 6
+                Finally
+                    pes2013stream.Dispose()
+                End Try
             Else
                 Dim i As Integer = 0
                 Do

@@ -125,7 +125,12 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub OpenWithTheExeNamesStadiumsFromItsRecords()
-        Using f As Form1 = Opened(MakeSpecial(), MakeExe())
+        ' Both files are held open for reading only, as a write-protected install folder or the
+        ' running game leaves them (root ignores a read-only mode), so Open may only read them.
+        Dim special As String = MakeSpecial(), exe As String = MakeExe()
+        Using specialLock As New FileStream(special, FileMode.Open, FileAccess.Read, FileShare.Read),
+              exeLock As New FileStream(exe, FileMode.Open, FileAccess.Read, FileShare.Read),
+              f As Form1 = Opened(special, exe)
             Assert.Equal(53, f.ListBox1.Items.Count)
             Assert.Equal("ALPHA ARENA".PadRight(52, ChrW(0)), f.ListBox1.Items(0))
             Assert.Equal("OMEGA PARK".PadRight(52, ChrW(0)), f.ListBox1.Items(1))
